@@ -10,9 +10,8 @@ Public Class Form1
     End Sub
 
     Private Sub SaveName_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveName.LostFocus
-        ' EndsWith is case-sensitive here, so "a.BLP" becomes "a.BLP.blp", and an empty box
-        ' becomes ".blp".
-        If Not SaveName.Text.EndsWith(".blp") Then
+        ' EndsWith ignores case here, so "a.BLP" stays as typed, and an empty box becomes ".blp".
+        If Not SaveName.Text.EndsWith(".blp", StringComparison.OrdinalIgnoreCase) Then
             SaveName.Text = SaveName.Text + ".blp"
         End If
     End Sub

@@ -1,0 +1,141 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Closes the modal window that a click opens, from a timer on the form's own thread.
+Friend Module Modal
+    Function Answer(owner As Form, click As Action, answerWith As Action(Of Form)) As Boolean
+        Dim answered As Boolean = False
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each open As Form In Application.OpenForms
+                    If open IsNot owner AndAlso open.Visible Then
+                        timer.Stop()
+                        answered = True
+                        answerWith(open)
+                        Exit For
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        click()
+        timer.Dispose()
+        Return answered
+    End Function
+
+    ' The text of the message box that click shows, or Nothing where it shows none.
+    Function MessageOf(owner As Form, click As Action) As String
+        Dim text As String = Nothing
+        Answer(owner, click,
+               Sub(box)
+                   text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+                   box.Close()
+               End Sub)
+        Return text
+    End Function
+End Module
+
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private ReadOnly form As New Form1()
+
+    Public Sub New()
+        form.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+    End Sub
+
+    Private Sub MoveFocus(toControl As Control)
+        toControl.Focus()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub StartOpensForm1AsMainWindowAndStaysUp()
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BLPPaletterGUI.exe")
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", Chr(34) & exe & Chr(34)) With {.UseShellExecute = False})
+            Try
+                Dim shown As Boolean = False
+                For attempt As Integer = 1 To 60
+                    Threading.Thread.Sleep(500)
+                    Dim windows As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    shown = windows.StandardOutput.ReadToEnd().Contains("""BLP Paletter GUI""")
+                    windows.WaitForExit()
+                    If shown OrElse program.HasExited Then Exit For
+                Next
+                Assert.True(shown, "the window BLP Paletter GUI did not come up")
+                Threading.Thread.Sleep(1000)
+                Assert.False(program.HasExited, "the program did not stay up")
+            Finally
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpenPutsTheChosenPathInTheFirstFieldAndCancelKeepsIt()
+        Dim chosen As String = Path.GetTempFileName()
+        Try
+            Dim dialogField = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.OpenFile)
+            Assert.True(Answer(form, AddressOf form.Open.PerformClick,
+                               Sub(dialog)
+                                   CType(dialogField("fileNameComboBox"), ComboBox).Text = chosen
+                                   CType(dialogField("openSaveButton"), Button).PerformClick()
+                               End Sub))
+            Assert.Equal(chosen, form.OpenName.Text)
+
+            form.OpenName.Text = "kept"
+            Assert.True(Answer(form, AddressOf form.Open.PerformClick,
+                               Sub(dialog) CType(dialogField("cancelButton"), Button).PerformClick()))
+            Assert.Equal("kept", form.OpenName.Text)
+        Finally
+            File.Delete(chosen)
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("Icon", "Icon.blp")>
+    <InlineData("Icon.BLP", "Icon.BLP")>
+    Public Sub OutputNameIsSelectedOnEntryAndGetsBlpOnLeaving(typed As String, expected As String)
+        form.SaveName.Text = typed
+        form.SaveName.Select(0, 0)
+        MoveFocus(form.SaveName)
+        Assert.Equal(typed.Length, form.SaveName.SelectionLength)
+        MoveFocus(form.OpenName)
+        Assert.Equal(expected, form.SaveName.Text)
+    End Sub
+
+    <Theory>
+    <InlineData("many", "256")>
+    <InlineData("300", "256")>
+    <InlineData("5", "16")>
+    <InlineData("100", "100")>
+    Public Sub PaletteSizeIsBroughtBetween16And256OnLeaving(typed As String, expected As String)
+        MoveFocus(form.PalletteSize)
+        form.PalletteSize.Text = typed
+        MoveFocus(form.OpenName)
+        Assert.Equal(expected, form.PalletteSize.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EachHelpButtonShowsItsOwnExplanation()
+        Dim explanations As New Dictionary(Of Button, String) From {
+            {form.Button5, "path of the file you wish to convert"},
+            {form.Button1, "name the new blp will have"},
+            {form.Button2, "jpeg compression instead of indexed colors"},
+            {form.Button3, "number of colours in the palette"},
+            {form.Button4, "compression ratio"},
+            {form.Button6, "Creates a file opening dialog"},
+            {form.Button7, "Sends the command to your system"}}
+        For Each help In explanations
+            Assert.Contains(help.Value, MessageOf(form, AddressOf help.Key.PerformClick))
+        Next
+    End Sub
+End Class
