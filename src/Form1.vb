@@ -69,10 +69,10 @@ Public Class Form1
         ' The argument order is input, output, number, flag, e.g. BLPaletter.exe "C:\img\a.tga"
         ' "C:\img\Icon.blp" 256 -p
         Dim shellCommand As String = "BLPaletter.exe " + Chr(34)
-        ' This is everything up to and including the last backslash, e.g. "C:\img\a.tga" gives
-        ' "C:\img\". With no backslash, LastIndexOf returns -1, so this is empty and the output
-        ' name is used as typed.
-        Dim directory As String = (OpenName.Text.Substring(0, OpenName.Text.LastIndexOf("\") + 1))
+        ' This is everything up to and including the last backslash or slash, e.g. "C:\img\a.tga"
+        ' gives "C:\img\" and "/img/a.tga" gives "/img/". With neither, LastIndexOfAny returns -1,
+        ' so this is empty and the output name is used as typed.
+        Dim directory As String = (OpenName.Text.Substring(0, OpenName.Text.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1))
         shellCommand += OpenName.Text + Chr(34) + " " + Chr(34)
         shellCommand += directory + SaveName.Text + Chr(34) + " "
         If JPEGBox.Checked Then

@@ -1,5 +1,7 @@
 Imports System.IO
 Imports System.Reflection
+Imports SixLabors.ImageSharp
+Imports SixLabors.ImageSharp.PixelFormats
 Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -21,8 +23,11 @@ Friend Module Modal
                 Next
             End Sub
         timer.Start()
-        click()
-        timer.Dispose()
+        Try
+            click()
+        Finally
+            timer.Dispose()
+        End Try
         Return answered
     End Function
 
@@ -42,14 +47,18 @@ Public Class Form1Tests
     Implements IDisposable
 
     Private ReadOnly form As New Form1()
+    Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
 
     Public Sub New()
+        ' Save runs BLPaletter.exe by name, as the README's start command finds it: on PATH.
+        Environment.SetEnvironmentVariable("PATH", AppDomain.CurrentDomain.BaseDirectory & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
         form.Show()
         Application.DoEvents()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
+        Directory.Delete(folder, True)
     End Sub
 
     Private Sub MoveFocus(toControl As Control)
@@ -137,5 +146,71 @@ Public Class Form1Tests
         For Each help In explanations
             Assert.Contains(help.Value, MessageOf(form, AddressOf help.Key.PerformClick))
         Next
+    End Sub
+
+    ' Makes a picture with many colours in the folder, and fills in Form1 to convert it to Icon.blp.
+    Private Function MakePicture(name As String, width As Integer, height As Integer) As String
+        Dim picturePath As String = Path.Combine(folder, name)
+        Using picture As New Image(Of Rgba32)(width, height)
+            For y As Integer = 0 To height - 1
+                For x As Integer = 0 To width - 1
+                    picture(x, y) = New Rgba32(CByte(4 * x), CByte(4 * y), CByte((x * y) Mod 256))
+                Next
+            Next
+            picture.Save(picturePath)
+        End Using
+        form.OpenName.Text = picturePath
+        form.SaveName.Text = "Icon.blp"
+        Return Path.Combine(folder, "Icon.blp")
+    End Function
+
+    ' The 38 numbers that follow "BLP1" in a BLP1 file's header.
+    Private Function HeaderOf(blp As Byte()) As Integer()
+        Assert.Equal("BLP1", Text.Encoding.ASCII.GetString(blp, 0, 4))
+        Return Enumerable.Range(0, 38).Select(Function(i) BitConverter.ToInt32(blp, 4 + 4 * i)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SaveInPaletteModeWritesAPalettedBlpBesideTheTga()
+        Dim blpPath As String = MakePicture("picture.tga", 64, 32)
+        form.PalletteSize.Text = "32"
+        Assert.Contains("-p", MessageOf(form, AddressOf form.SaveButton.PerformClick))
+        Dim blp As Byte() = File.ReadAllBytes(blpPath)
+        Dim header As Integer() = HeaderOf(blp)
+        Assert.Equal({1, 0, 64, 32, 5, 1}, header.Take(6))
+        Assert.Equal(7, header.Skip(22).Count(Function(size) size > 0))
+        Dim level As Byte() = blp.Skip(header(6)).Take(header(22)).ToArray()
+        Assert.Equal(64 * 32, level.Length)
+        Assert.InRange(level.Max(), CByte(1), CByte(31))
+    End Sub
+
+    <Fact>
+    Public Sub SaveInJpegModeWritesABlpWhoseFirstLevelDecodesToTheJpegsSize()
+        Dim blpPath As String = MakePicture("picture.jpg", 64, 64)
+        form.JPEGBox.Checked = True
+        Assert.Contains("-j", MessageOf(form, AddressOf form.SaveButton.PerformClick))
+        Dim blp As Byte() = File.ReadAllBytes(blpPath)
+        Dim header As Integer() = HeaderOf(blp)
+        Assert.Equal({0, 0, 64, 64, 5, 1}, header.Take(6))
+        Dim sharedHeader As Integer = BitConverter.ToInt32(blp, 156)
+        Dim jpeg As Byte() = blp.Skip(160).Take(sharedHeader).Concat(blp.Skip(header(6)).Take(header(22))).ToArray()
+        Using level As Image = Image.Load(jpeg)
+            Assert.Equal(New Size(64, 64), level.Size())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesNothingForSidesThatAreNoPowersOf2()
+        Dim blpPath As String = MakePicture("picture.tga", 48, 64)
+        Assert.NotNull(MessageOf(form, AddressOf form.SaveButton.PerformClick))
+        Assert.False(File.Exists(blpPath))
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesANameWithAQuotationMarkAndRunsNothing()
+        MakePicture("picture.tga", 64, 64)
+        form.SaveName.Text = "Ic" & Chr(34) & "on.blp"
+        Assert.Equal("File names may not contain quotation marks.", MessageOf(form, AddressOf form.SaveButton.PerformClick))
+        Assert.Empty(Directory.GetFiles(folder, "*.blp"))
     End Sub
 End Class
