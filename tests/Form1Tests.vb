@@ -49,9 +49,12 @@ Public Class Form1Tests
     Private ReadOnly form As New Form1()
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
 
-    Public Sub New()
+    Shared Sub New()
         ' Save runs BLPaletter.exe by name, as the README's start command finds it: on PATH.
         Environment.SetEnvironmentVariable("PATH", AppDomain.CurrentDomain.BaseDirectory & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
+    Public Sub New()
         form.Show()
         Application.DoEvents()
     End Sub
