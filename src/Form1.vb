@@ -62,19 +62,19 @@ Public Class Form1
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         ' Both paths are wrapped in quotation marks in the command, so a quote inside a name would
         ' end that argument early.
-        If OpenName.Text.Contains(Chr(34)) OrElse SaveName.Text.Contains(Chr(34)) Then
+        If OpenName.Text.Contains(ControlChars.Quote) OrElse SaveName.Text.Contains(ControlChars.Quote) Then
             MessageBox.Show("File names may not contain quotation marks.")
             Exit Sub
         End If
         ' The argument order is input, output, number, flag, e.g. BLPaletter.exe "C:\img\a.tga"
         ' "C:\img\Icon.blp" 256 -p
-        Dim shellCommand As String = "BLPaletter.exe " + Chr(34)
+        Dim shellCommand As String = "BLPaletter.exe " + ControlChars.Quote
         ' This is everything up to and including the last backslash or slash, e.g. "C:\img\a.tga"
         ' gives "C:\img\" and "/img/a.tga" gives "/img/". With neither, LastIndexOfAny returns -1,
         ' so this is empty and the output name is used as typed.
-        Dim directory As String = (OpenName.Text.Substring(0, OpenName.Text.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1))
-        shellCommand += OpenName.Text + Chr(34) + " " + Chr(34)
-        shellCommand += directory + SaveName.Text + Chr(34) + " "
+        Dim directory As String = OpenName.Text.Substring(0, OpenName.Text.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
+        shellCommand += OpenName.Text + ControlChars.Quote + " " + ControlChars.Quote
+        shellCommand += directory + SaveName.Text + ControlChars.Quote + " "
         If JPEGBox.Checked Then
             ' The chosen number always comes before the mode flag, -j for JPEG or -p for palette.
             shellCommand += Compression.Value.ToString + " "
@@ -86,7 +86,7 @@ Public Class Form1
         ' Waiting until the converter exits means the message below is shown only after it has
         ' finished.
         Shell(shellCommand, AppWinStyle.NormalNoFocus, True)
-        MessageBox.Show("The following shell command has been executed: " + Chr(13).ToString() + Chr(10).ToString() + shellCommand + Chr(13).ToString() + Chr(10).ToString() + Chr(13).ToString() + Chr(10).ToString() _
+        MessageBox.Show("The following shell command has been executed: " + ControlChars.CrLf + shellCommand + ControlChars.CrLf + ControlChars.CrLf _
                         + "If your picture was not converted, ensure that all fields were filled in correctly and that the picture is a jpg, tga, or bmp with dimensions that are powers of 2")
     End Sub
 End Class
