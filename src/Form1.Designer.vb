@@ -23,17 +23,17 @@ Partial Class Form1
         Me.SaveName = New System.Windows.Forms.TextBox
         Me.Open = New System.Windows.Forms.Button
         Me.OpenFile = New System.Windows.Forms.OpenFileDialog
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.SaveNameHelp = New System.Windows.Forms.Button
         Me.JPEGBox = New System.Windows.Forms.CheckBox
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.JPEGBoxHelp = New System.Windows.Forms.Button
         Me.PalletteSize = New System.Windows.Forms.ComboBox
-        Me.Button3 = New System.Windows.Forms.Button
+        Me.PalletteSizeHelp = New System.Windows.Forms.Button
         Me.Compression = New System.Windows.Forms.NumericUpDown
-        Me.Button4 = New System.Windows.Forms.Button
-        Me.Button5 = New System.Windows.Forms.Button
+        Me.CompressionHelp = New System.Windows.Forms.Button
+        Me.OpenNameHelp = New System.Windows.Forms.Button
         Me.SaveButton = New System.Windows.Forms.Button
-        Me.Button6 = New System.Windows.Forms.Button
-        Me.Button7 = New System.Windows.Forms.Button
+        Me.OpenHelp = New System.Windows.Forms.Button
+        Me.SaveButtonHelp = New System.Windows.Forms.Button
         CType(Me.Compression, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -67,14 +67,14 @@ Partial Class Form1
         Me.OpenFile.InitialDirectory = "./"
         Me.OpenFile.Title = "File to Convert"
         '
-        'Button1
+        'SaveNameHelp
         '
-        Me.Button1.Location = New System.Drawing.Point(205, 36)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(23, 23)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "?"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.SaveNameHelp.Location = New System.Drawing.Point(205, 36)
+        Me.SaveNameHelp.Name = "SaveNameHelp"
+        Me.SaveNameHelp.Size = New System.Drawing.Size(23, 23)
+        Me.SaveNameHelp.TabIndex = 3
+        Me.SaveNameHelp.Text = "?"
+        Me.SaveNameHelp.UseVisualStyleBackColor = True
         '
         'JPEGBox
         '
@@ -86,14 +86,14 @@ Partial Class Form1
         Me.JPEGBox.Text = "Use JPEG Compression"
         Me.JPEGBox.UseVisualStyleBackColor = True
         '
-        'Button2
+        'JPEGBoxHelp
         '
-        Me.Button2.Location = New System.Drawing.Point(205, 61)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(23, 23)
-        Me.Button2.TabIndex = 5
-        Me.Button2.Text = "?"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.JPEGBoxHelp.Location = New System.Drawing.Point(205, 61)
+        Me.JPEGBoxHelp.Name = "JPEGBoxHelp"
+        Me.JPEGBoxHelp.Size = New System.Drawing.Size(23, 23)
+        Me.JPEGBoxHelp.TabIndex = 5
+        Me.JPEGBoxHelp.Text = "?"
+        Me.JPEGBoxHelp.UseVisualStyleBackColor = True
         '
         'PalletteSize
         '
@@ -105,14 +105,14 @@ Partial Class Form1
         Me.PalletteSize.TabIndex = 6
         Me.PalletteSize.Text = "256"
         '
-        'Button3
+        'PalletteSizeHelp
         '
-        Me.Button3.Location = New System.Drawing.Point(205, 87)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(23, 23)
-        Me.Button3.TabIndex = 7
-        Me.Button3.Text = "?"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.PalletteSizeHelp.Location = New System.Drawing.Point(205, 87)
+        Me.PalletteSizeHelp.Name = "PalletteSizeHelp"
+        Me.PalletteSizeHelp.Size = New System.Drawing.Size(23, 23)
+        Me.PalletteSizeHelp.TabIndex = 7
+        Me.PalletteSizeHelp.Text = "?"
+        Me.PalletteSizeHelp.UseVisualStyleBackColor = True
         '
         'Compression
         '
@@ -123,23 +123,23 @@ Partial Class Form1
         Me.Compression.TabIndex = 8
         Me.Compression.Value = New Decimal(New Integer() {75, 0, 0, 0})
         '
-        'Button4
+        'CompressionHelp
         '
-        Me.Button4.Location = New System.Drawing.Point(205, 113)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(23, 23)
-        Me.Button4.TabIndex = 9
-        Me.Button4.Text = "?"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.CompressionHelp.Location = New System.Drawing.Point(205, 113)
+        Me.CompressionHelp.Name = "CompressionHelp"
+        Me.CompressionHelp.Size = New System.Drawing.Size(23, 23)
+        Me.CompressionHelp.TabIndex = 9
+        Me.CompressionHelp.Text = "?"
+        Me.CompressionHelp.UseVisualStyleBackColor = True
         '
-        'Button5
+        'OpenNameHelp
         '
-        Me.Button5.Location = New System.Drawing.Point(205, 10)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(23, 23)
-        Me.Button5.TabIndex = 10
-        Me.Button5.Text = "?"
-        Me.Button5.UseVisualStyleBackColor = True
+        Me.OpenNameHelp.Location = New System.Drawing.Point(205, 10)
+        Me.OpenNameHelp.Name = "OpenNameHelp"
+        Me.OpenNameHelp.Size = New System.Drawing.Size(23, 23)
+        Me.OpenNameHelp.TabIndex = 10
+        Me.OpenNameHelp.Text = "?"
+        Me.OpenNameHelp.UseVisualStyleBackColor = True
         '
         'SaveButton
         '
@@ -150,40 +150,40 @@ Partial Class Form1
         Me.SaveButton.Text = "Save"
         Me.SaveButton.UseVisualStyleBackColor = True
         '
-        'Button6
+        'OpenHelp
         '
-        Me.Button6.Location = New System.Drawing.Point(205, 142)
-        Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(23, 23)
-        Me.Button6.TabIndex = 12
-        Me.Button6.Text = "?"
-        Me.Button6.UseVisualStyleBackColor = True
+        Me.OpenHelp.Location = New System.Drawing.Point(205, 142)
+        Me.OpenHelp.Name = "OpenHelp"
+        Me.OpenHelp.Size = New System.Drawing.Size(23, 23)
+        Me.OpenHelp.TabIndex = 12
+        Me.OpenHelp.Text = "?"
+        Me.OpenHelp.UseVisualStyleBackColor = True
         '
-        'Button7
+        'SaveButtonHelp
         '
-        Me.Button7.Location = New System.Drawing.Point(206, 171)
-        Me.Button7.Name = "Button7"
-        Me.Button7.Size = New System.Drawing.Size(23, 23)
-        Me.Button7.TabIndex = 13
-        Me.Button7.Text = "?"
-        Me.Button7.UseVisualStyleBackColor = True
+        Me.SaveButtonHelp.Location = New System.Drawing.Point(206, 171)
+        Me.SaveButtonHelp.Name = "SaveButtonHelp"
+        Me.SaveButtonHelp.Size = New System.Drawing.Size(23, 23)
+        Me.SaveButtonHelp.TabIndex = 13
+        Me.SaveButtonHelp.Text = "?"
+        Me.SaveButtonHelp.UseVisualStyleBackColor = True
         '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(241, 206)
-        Me.Controls.Add(Me.Button7)
-        Me.Controls.Add(Me.Button6)
+        Me.Controls.Add(Me.SaveButtonHelp)
+        Me.Controls.Add(Me.OpenHelp)
         Me.Controls.Add(Me.SaveButton)
-        Me.Controls.Add(Me.Button5)
-        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.OpenNameHelp)
+        Me.Controls.Add(Me.CompressionHelp)
         Me.Controls.Add(Me.Compression)
-        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.PalletteSizeHelp)
         Me.Controls.Add(Me.PalletteSize)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.JPEGBoxHelp)
         Me.Controls.Add(Me.JPEGBox)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.SaveNameHelp)
         Me.Controls.Add(Me.Open)
         Me.Controls.Add(Me.SaveName)
         Me.Controls.Add(Me.OpenName)
@@ -203,16 +203,16 @@ Partial Class Form1
     Friend WithEvents SaveName As System.Windows.Forms.TextBox
     Friend WithEvents Open As System.Windows.Forms.Button
     Friend WithEvents OpenFile As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents SaveNameHelp As System.Windows.Forms.Button
     Friend WithEvents JPEGBox As System.Windows.Forms.CheckBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents JPEGBoxHelp As System.Windows.Forms.Button
     Friend WithEvents PalletteSize As System.Windows.Forms.ComboBox
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents PalletteSizeHelp As System.Windows.Forms.Button
     Friend WithEvents Compression As System.Windows.Forms.NumericUpDown
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents CompressionHelp As System.Windows.Forms.Button
+    Friend WithEvents OpenNameHelp As System.Windows.Forms.Button
     Friend WithEvents SaveButton As System.Windows.Forms.Button
-    Friend WithEvents Button6 As System.Windows.Forms.Button
-    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents OpenHelp As System.Windows.Forms.Button
+    Friend WithEvents SaveButtonHelp As System.Windows.Forms.Button
 
 End Class

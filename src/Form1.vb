@@ -16,11 +16,11 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub SaveNameHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveNameHelp.Click
         MessageBox.Show("Type the name the new blp will have. .blp will automatically be appended to your filename if you do not place it there. The file will be placed in the same directory as the original file.")
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub JPEGBoxHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JPEGBoxHelp.Click
         MessageBox.Show("This program will automatically use a palette rather than jpeg compression. Check this box to use jpeg compression instead of indexed colors.")
     End Sub
 
@@ -39,23 +39,23 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub PalletteSizeHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PalletteSizeHelp.Click
         MessageBox.Show("This value is only used if not using JPEG compression. It determines the number of colours in the palette used. It must be an integer between 16 and 256. A lower number will decrease the size of the file at the expense of quality, the inverse is true for larger numbers.")
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub CompressionHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompressionHelp.Click
         MessageBox.Show("This value is only used when JPEG compression is selected. It determines the compression ratio. It must be an integer between 1 and 100. Lower numbers will decrease file size at the expense of quality, the inverse is true for higher numbers.")
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub OpenNameHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenNameHelp.Click
         MessageBox.Show("This field should contain the path of the file you wish to convert. Use the open button to fill in the path automatically from a fil opening dialog. The file must be in blp, jpg, or tga format and must have dimensions that are a power of 2.")
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub OpenHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenHelp.Click
         MessageBox.Show("Creates a file opening dialog that can be used to automatically fill in the path of the file you wish to convert for the first text field. The file must be in blp, jpg, or tga format and must have dimensions that are a power of 2.")
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub SaveButtonHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButtonHelp.Click
         MessageBox.Show("Sends the command to your system to convert the file based on the options you selected. Ensure all fields are filled in completely and correctly or this will cause an error and not convert the file.")
     End Sub
 

@@ -139,13 +139,13 @@ Public Class Form1Tests
     <Fact>
     Public Sub EachHelpButtonShowsItsOwnExplanation()
         Dim explanations As New Dictionary(Of Button, String) From {
-            {form.Button5, "path of the file you wish to convert"},
-            {form.Button1, "name the new blp will have"},
-            {form.Button2, "jpeg compression instead of indexed colors"},
-            {form.Button3, "number of colours in the palette"},
-            {form.Button4, "compression ratio"},
-            {form.Button6, "Creates a file opening dialog"},
-            {form.Button7, "Sends the command to your system"}}
+            {form.OpenNameHelp, "path of the file you wish to convert"},
+            {form.SaveNameHelp, "name the new blp will have"},
+            {form.JPEGBoxHelp, "jpeg compression instead of indexed colors"},
+            {form.PalletteSizeHelp, "number of colours in the palette"},
+            {form.CompressionHelp, "compression ratio"},
+            {form.OpenHelp, "Creates a file opening dialog"},
+            {form.SaveButtonHelp, "Sends the command to your system"}}
         For Each help In explanations
             Assert.Contains(help.Value, MessageOf(form, AddressOf help.Key.PerformClick))
         Next
